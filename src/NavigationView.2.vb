@@ -10,7 +10,7 @@ Imports TALMEBEX.Infrastructure.Interface.WICExtensions
 ''' Navigation tree for the System Administration area; node enablement follows the admin flags
 ''' gathered in ResetSecurity.
 ''' </summary>
-Public Class NavigationView
+Partial Public Class NavigationView
 
   Inherits WicNavigationView
   Implements INavigationView

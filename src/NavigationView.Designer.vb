@@ -2,7 +2,7 @@ Imports TALMEBEX
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class NavigationView
-    Inherits System.Windows.Forms.UserControl
+    Inherits TALMEBEX.Infrastructure.Library.WicNavigationView
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -11,8 +11,8 @@ Imports Microsoft.Practices.CompositeUI.SmartParts
 Imports Microsoft.Practices.CompositeUI.Collections
 
 <SmartPart()> _
-Public Class NavigationView
-    Inherits UserControl
+Partial Public Class NavigationView
+    Inherits WicNavigationView
     Implements INavigationView
 
 
@@ -500,10 +500,6 @@ Public Class NavigationView
     ''' </summary>
     Public Sub SelectNode(ByVal name As String) Implements INavigationView.SelectNode
         tvwSAMenu.SelectedNode = GetNode(tvwSAMenu.Nodes, name)
-    End Sub
-
-    Public Sub ResetSecurity() Implements INavigationView.ResetSecurity
-        _presenter.ResetSecurity()
     End Sub
 
     ''' <summary>
