@@ -149,9 +149,13 @@ Public Class RuleTests
     End Sub
 
     <Test()> _
-    Public Sub LoadWithoutEmergencyOrPrintRightsSkipsCacheAndMenu()
-        Using h As Harness = Loaded(Sub(b) b.Parameters("System.UseEmergencyPreparedness") = "NO")
+    Public Sub LoadWithoutEmergencyPrintRightsOrMessageSkipsThem()
+        Using h As Harness = Loaded(Sub(b)
+                                        b.Parameters("System.UseEmergencyPreparedness") = "NO"
+                                        b.Parameters("SA.BusinessAreaMessage") = " "
+                                    End Sub)
             Assert.AreEqual(0, h.BackEnd.CacheRefreshes)
+            Assert.AreEqual("Topic: StatusUpdate Data: Ready", h.Published().Last(Function(l) l.StartsWith("Topic: StatusUpdate")))
             Assert.IsEmpty(h.Screens.MenuItems)
             h.Published()
             h.Fire("BeforeLoadOP")
