@@ -1,5 +1,4 @@
 ' Stand-in for CAB's event broker and commands: topics by name, reached by every built object.
-Imports System.Threading
 
 Namespace Microsoft.Practices.CompositeUI.EventBroker
 

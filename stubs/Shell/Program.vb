@@ -25,9 +25,9 @@ Public Module Program
         workItem.Services.Add(Of IModuleEnumerator)(store)
         workItem.Services.Add(Of IModuleLoaderService)(New ModuleLoaderService())
         workItem.Services.Add(Of ISecurityService)(New SecurityService(data))
-        workItem.Services.Add(Of ISystemParameterService)(New SystemParameterService(data))
-        workItem.Services.Add(Of IClinicSelectionService)(New ClinicSelectionService(data))
-        workItem.Services.Add(Of ICacheConfigService)(New CacheConfigService(data))
+        workItem.Services.Add(Of ISystemParameterService)(data)
+        workItem.Services.Add(Of IClinicSelectionService)(data)
+        workItem.Services.Add(Of ICacheConfigService)(data)
         If data.Connected IsNot Nothing Then workItem.Items.Add(Boolean.Parse(data.Connected), "Connected")
 
         Dim form As New ShellForm(workItem, data)

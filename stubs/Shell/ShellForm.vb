@@ -43,9 +43,8 @@ Public Class ShellForm
 
         ' The Change Clinic menu follows the command, which the area enables once it is ready.
         Dim changeClinicCommand As Command = workItem.Commands("Change Clinic")
-        changeClinicCommand.Status = CommandStatus.Disabled
-        _clinicMenu.Enabled = False
         AddHandler changeClinicCommand.Changed, Sub() _clinicMenu.Enabled = (changeClinicCommand.Status = CommandStatus.Enabled)
+        changeClinicCommand.Status = CommandStatus.Disabled
 
         workItem.BuildUp(Me)
         workItem.Workspaces.Add(_leftWorkspace, "LeftWorkspace")

@@ -9,9 +9,11 @@ Imports TALMEBEX.CacheConfigController.Interface.Services
 
 ''' <summary>
 ''' The data file: clinics with their navigation settings, the areas and permission records of
-''' the user in each, the system parameters and Connected.
+''' the user in each, the system parameters and Connected. It answers as the system parameter,
+''' clinic selection and FM cache services.
 ''' </summary>
 Public Class ShellData
+    Implements ISystemParameterService, IClinicSelectionService, ICacheConfigService
     Private ReadOnly _root As XElement
 
     Public Sub New(ByVal path As String)
@@ -33,9 +35,34 @@ Public Class ShellData
         End Get
     End Property
 
-    Public Function Parameter(ByVal name As String) As String
-        Return _root.Elements("Parameter").Where(Function(p) p.@Name = name).Select(Function(p) p.@Value).FirstOrDefault()
+    ''' <summary>
+    ''' A parameter missing from the data file has no character value.
+    ''' </summary>
+    Public Function GetSystemParameter(ByVal name As String) As SystemParameter Implements ISystemParameterService.GetSystemParameter
+        Return New SystemParameter With {.CharacterValue = _root.Elements("Parameter").Where(Function(p) p.@Name = name).Select(Function(p) p.@Value).FirstOrDefault()}
     End Function
+
+    ''' <summary>
+    ''' The current clinic's attributes area + "Navigation", area + "ExcludedNodes" and GLDataRecon.
+    ''' </summary>
+    Public Function IsNavigationEnable(ByVal area As String) As Boolean Implements IClinicSelectionService.IsNavigationEnable
+        Return CStr(CurrentClinic.Attribute(area & "Navigation")) = "true"
+    End Function
+
+    Public Function NavigationExcludedNodes(ByVal area As String) As String Implements IClinicSelectionService.NavigationExcludedNodes
+        Return CStr(CurrentClinic.Attribute(area & "ExcludedNodes"))
+    End Function
+
+    Public Function IsGLDataRecon() As Boolean Implements IClinicSelectionService.IsGLDataRecon
+        Return CurrentClinic.@GLDataRecon = "true"
+    End Function
+
+    ''' <summary>
+    ''' Stands in for the server's refresh of the FM cache: it says so on standard output.
+    ''' </summary>
+    Public Sub GetFMCache() Implements ICacheConfigService.GetFMCache
+        Console.WriteLine("FM cache refreshed for clinic " & CurrentClinic.@Name)
+    End Sub
 End Class
 
 ''' <summary>
@@ -71,61 +98,5 @@ Public Class SecurityService
 
     Public Sub ResetSecurity() Implements ISecurityService.ResetSecurity
         _clinic = Nothing
-    End Sub
-End Class
-
-Public Class SystemParameterService
-    Implements ISystemParameterService
-    Private ReadOnly _data As ShellData
-
-    Public Sub New(ByVal data As ShellData)
-        _data = data
-    End Sub
-
-    ''' <summary>
-    ''' A parameter missing from the data file has no character value.
-    ''' </summary>
-    Public Function GetSystemParameter(ByVal name As String) As SystemParameter Implements ISystemParameterService.GetSystemParameter
-        Return New SystemParameter With {.CharacterValue = _data.Parameter(name)}
-    End Function
-End Class
-
-''' <summary>
-''' The current clinic's attributes area + "Navigation", area + "ExcludedNodes" and GLDataRecon.
-''' </summary>
-Public Class ClinicSelectionService
-    Implements IClinicSelectionService
-    Private ReadOnly _data As ShellData
-
-    Public Sub New(ByVal data As ShellData)
-        _data = data
-    End Sub
-
-    Public Function IsNavigationEnable(ByVal area As String) As Boolean Implements IClinicSelectionService.IsNavigationEnable
-        Return CStr(_data.CurrentClinic.Attribute(area & "Navigation")) = "true"
-    End Function
-
-    Public Function NavigationExcludedNodes(ByVal area As String) As String Implements IClinicSelectionService.NavigationExcludedNodes
-        Return CStr(_data.CurrentClinic.Attribute(area & "ExcludedNodes"))
-    End Function
-
-    Public Function IsGLDataRecon() As Boolean Implements IClinicSelectionService.IsGLDataRecon
-        Return _data.CurrentClinic.@GLDataRecon = "true"
-    End Function
-End Class
-
-''' <summary>
-''' Stands in for the server's refresh of the FM cache: it says so on standard output.
-''' </summary>
-Public Class CacheConfigService
-    Implements ICacheConfigService
-    Private ReadOnly _data As ShellData
-
-    Public Sub New(ByVal data As ShellData)
-        _data = data
-    End Sub
-
-    Public Sub GetFMCache() Implements ICacheConfigService.GetFMCache
-        Console.WriteLine("FM cache refreshed for clinic " & _data.CurrentClinic.@Name)
     End Sub
 End Class
