@@ -172,8 +172,9 @@ Partial Public Class NavigationView
         ' new survey
         uINode = GetNode(tvwSAMenu.Nodes, "New Survey")
         If uINode IsNot Nothing Then
-            enabled = _
-               _presenter.GetUpdateAccessToUnit("Survey Detail")
+            enabled = If(connected, _
+               _presenter.GetUpdateAccessToUnit("Survey Detail"), _
+               False)
             extMine.SetNoAccess(uINode, Not enabled)
 
             'surveys 

@@ -25,15 +25,17 @@ Public Class RuleTests
     End Sub
 
     <Test()> _
-    Public Sub DisconnectedUsersGetNoNewClinicOrUser()
+    Public Sub DisconnectedUsersGetNoNewClinicUserOrSurvey()
         Using h As New Harness(Sub(x)
                                    x.WorkItem.Items.Add(False, "Connected")
                                    x.BackEnd.Grant("Clinic Details", "EVU")
                                    x.BackEnd.Grant("User Properties", "EVU")
+                                   x.BackEnd.Grant("Survey Detail", "EVU")
                                End Sub)
             h.Fire("LoadSA")
             Assert.IsTrue(h.Locked("New Clinic"))
             Assert.IsTrue(h.Locked("New User"))
+            Assert.IsTrue(h.Locked("New Survey"))
             Assert.IsFalse(h.Locked("Search Clinics"))
         End Using
     End Sub
