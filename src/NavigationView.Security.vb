@@ -101,7 +101,7 @@ Partial Public Class NavigationView
         Select Case unitType
 
             Case UnitTypes.GroupTree
-                name = CStr(ParentRow!Name).ToString.Trim
+                name = CStr(ParentRow!Name).Trim
 
                 node = AddNode(IParent, ParentRow, name)
 
@@ -109,7 +109,7 @@ Partial Public Class NavigationView
 
 
             Case UnitTypes.Root
-                name = CStr(ParentRow!Name).ToString.Trim
+                name = CStr(ParentRow!Name).Trim
 
 
                 node = AddNode(IParent, ParentRow, name)

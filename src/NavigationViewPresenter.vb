@@ -5,7 +5,6 @@ Public Class NavigationViewPresenter
 	Inherits Infrastructure.Interface.Presenter(Of INavigationView)
 
 	Private _loadEventArgs As TALMEBEX.Infrastructure.Interface.EventArgs(Of String)
-	Private _tempLoadEventArgs As EventArgs
 
 #Region "View Constructors"
 
@@ -452,9 +451,6 @@ Public Class NavigationViewPresenter
 			_loadEventArgs = New Infrastructure.Interface.EventArgs(Of String)(unitName)
 		Else
 			_loadEventArgs.Data = unitName
-		End If
-		If _tempLoadEventArgs Is Nothing Then
-			_tempLoadEventArgs = New EventArgs
 		End If
 
 		' Each case compares with String.Equals, which is ordinal and case-sensitive, so node

@@ -132,7 +132,7 @@ Public Class SAViewPresenter
         ' view and only refresh its navigation.
         If _navigationView Is Nothing Then
             _navigationView = WorkItem.SmartParts.AddNew(Of NavigationView)()
-            DirectCast(_navigationView, INavigationView).SetCursor(Cursors.WaitCursor)
+            _navigationView.SetCursor(Cursors.WaitCursor)
             RaiseEvent ShowStatusMessage(Me, New EventArgs(Of String)("Preparing System Administration..."))
             ' Lets the cursor and status message paint before the long-running module load.
             Application.DoEvents()
@@ -146,7 +146,7 @@ Public Class SAViewPresenter
 
         ' Null or whitespace values skip the cache refresh.
         If Not String.IsNullOrWhiteSpace(emergencyPreparedness) AndAlso emergencyPreparedness.EqualsMe("YES") Then
-            DirectCast(_navigationView, INavigationView).SetCursor(Cursors.WaitCursor)
+            _navigationView.SetCursor(Cursors.WaitCursor)
             RaiseEvent ShowStatusMessage(Me, New EventArgs(Of String)("Checking and Refreshing Local Data..."))
             Application.DoEvents()
             ' Passing True makes the call throw if the cache service is not registered.
@@ -154,13 +154,13 @@ Public Class SAViewPresenter
         End If
         '******END Refresh FM Cache 
 
-        DirectCast(_navigationView, INavigationView).SetCursor(Cursors.Default)
+        _navigationView.SetCursor(Cursors.Default)
         RaiseEvent ShowStatusMessage(Me, New EventArgs(Of String)("Ready"))
         Application.DoEvents()
 
-        WorkItem.Workspaces("LeftWorkspace").Show(DirectCast(_navigationView, Object))
+        WorkItem.Workspaces("LeftWorkspace").Show(_navigationView)
         ' The presenter field still holds the view, so later LoadSA calls can reuse it.
-        WorkItem.SmartParts.Remove(DirectCast(_navigationView, Object))
+        WorkItem.SmartParts.Remove(_navigationView)
 
         If GetAccessToUnit("Authorization Keys Output") Then
             Dim newMenuItem As String = "Print Authorization Keys"
@@ -192,14 +192,14 @@ Public Class SAViewPresenter
 
         ws.EnableSmartPart(View, enable)
 
-        If Not e.Data Is Nothing AndAlso Not e.Data Is Nothing AndAlso e.Data.Equals("SA") Then
+        If Not e.Data Is Nothing AndAlso e.Data.Equals("SA") Then
             If Not _navigationView Is Nothing Then
                 If enable Then
                     _navigationView.ResetSecurity()
                     _navigationView.SetNavigation()
                 Else
                     e.Data = Nothing
-                    ws.Close(DirectCast(_navigationView, Object))
+                    ws.Close(_navigationView)
                     ' Once disposed and cleared, the next LoadSA builds a fresh view and reloads
                     ' its modules check.
                     DirectCast(_navigationView, NavigationView).Dispose()
@@ -242,7 +242,7 @@ Public Class SAViewPresenter
 
         Dim found As Boolean
         For Each m As Microsoft.Practices.CompositeUI.Services.LoadedModuleInfo In WorkItem.Services.Get(Of Microsoft.Practices.CompositeUI.Services.IModuleLoaderService).LoadedModules
-            found = (m.Assembly.ManifestModule.Name.Trim.Equals([module].AssemblyFile.ToString.Trim, StringComparison.CurrentCultureIgnoreCase))
+            found = (m.Assembly.ManifestModule.Name.Trim.Equals([module].AssemblyFile.Trim, StringComparison.CurrentCultureIgnoreCase))
             If found Then Exit For
         Next
 
