@@ -223,7 +223,7 @@ Public Class NavigationViewPresenter
 	Public Event LoadInstitutions As EventHandler(Of EventArgs)
 
 	<EventPublication("Error Codes", PublicationScope.Global)> _
-	Public Event LoadXCodes As EventHandler(Of EventArgs)
+	Public Event LoadClaimErrorCodes As EventHandler(Of EventArgs)
 
 	<EventPublication("Vendor Status Codes", PublicationScope.Global)> _
 	Public Event LoadVendorStatusCodes As EventHandler(Of EventArgs)
@@ -580,7 +580,7 @@ Public Class NavigationViewPresenter
 				RaiseEvent LoadInstitutions(Me, _loadEventArgs)
 
 			Case nodeName.Equals("Error Codes")
-				RaiseEvent LoadXCodes(Me, _loadEventArgs)
+				RaiseEvent LoadClaimErrorCodes(Me, _loadEventArgs)
 
 			Case nodeName.Equals("Vendor Status Codes")
 				RaiseEvent LoadVendorStatusCodes(Me, _loadEventArgs)
