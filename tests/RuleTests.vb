@@ -3,7 +3,7 @@ Imports TALMEBEX.Infrastructure.Library
 Imports Microsoft.Practices.CompositeUI.Configuration
 
 ''' <summary>
-''' The rules, branches and error paths the area's jobs rest on.
+''' The rules, branches and error paths that the area's work rests on.
 ''' </summary>
 <TestFixture()> _
 Public Class RuleTests

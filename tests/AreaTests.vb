@@ -2,10 +2,10 @@ Imports Microsoft.Practices.CompositeUI.Commands
 Imports TALMEBEX.Infrastructure.Interface
 
 ''' <summary>
-''' One test for each job of the area, run as the shell runs it.
+''' One test for each thing the area does, run as the shell runs it.
 ''' </summary>
 <TestFixture()> _
-Public Class JobTests
+Public Class AreaTests
 
     <Test()> _
     Public Sub AreaEntryFollowsAccessToSA()
